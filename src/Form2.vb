@@ -50,7 +50,11 @@ Public Class Form2
             cmd.Parameters.AddWithValue("ID_ID", txtID.Text)
             cmd.Parameters.AddWithValue("ID_Name", txtName.Text)
             conn.Open()
-            cmd.ExecuteNonQuery()
+            Try
+                cmd.ExecuteNonQuery()
+            Catch Ex As OleDb.OleDbException
+                MessageBox.Show(Ex.Message)
+            End Try
             conn.Close()
             FillData()
 

@@ -115,12 +115,15 @@ Public Class Form2Tests
     End Sub
 
     <Fact>
-    Public Sub InsertOfAnIDThatIsThereThrowsAndAddsNothing()
+    Public Sub InsertOfAnIDThatIsThereShowsTheMessageAddsNothingAndTheFormGoesOn()
         Query("Insert Into T_ID Values (7, 'Ahmad')")
         Form.Show()
         Type("7", "Sara")
-        Assert.Throws(Of OleDb.OleDbException)(Sub() Click("btnInsert"))
+        Assert.Contains("UNIQUE", Click("btnInsert"))
         Assert.Equal("7|Ahmad", Rows())
+        Type("8", "Omar")
+        Assert.Null(Click("btnInsert"))
+        Assert.Equal("7|Ahmad" & vbLf & "8|Omar", Rows())
     End Sub
 
 End Class
